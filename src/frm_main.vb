@@ -240,7 +240,7 @@ Public Class frm_main
                     zaehler = 0
 
                     While r2.read
-                        If Not (finde(r2("datei"), 3)) Or zaehler > 0 Then
+                        If Not (finde(r1("datum") & ", " & Format(r2("groesse") / 1024, "##,##0.00") & " kb", 3)) Or zaehler > 0 Then
                             If zaehler = 0 Then
                                 ' Groups in this category are labelled by date and size, not
                                 ' by name. Their children show the full path joined with a

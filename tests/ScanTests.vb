@@ -1,0 +1,54 @@
+Public Class ScanTests
+
+    ' Job 2: Starten lists each group of doubles once under its categories and enables Drucken.
+    <Fact>
+    Public Sub StartenListsTheDoublesOfEachCategory()
+        Try
+            Dim r As String = MakeFolder()
+            Dim a As String = Path.Combine(r, "a"), b As String = Path.Combine(r, "b")
+            Dim c As String = Path.Combine(r, "c"), d As String = Path.Combine(c, "d")
+            Dim same As String = "same.txt {" & a & " {" & Detail(T1, 6) & "}; " & b & " {" & Detail(T1, 6) & "}}"
+            Dim ns As String = "ns.txt {" & b & " {" & Detail(T2, 5) & "}; " & d & " {" & Detail(T3, 5) & "}}"
+            Scan(r)
+
+            Assert.Equal({same}, Groups(0))
+            Assert.Equal({same, ns}, Groups(1))
+            Assert.Equal({same, ns, "n.txt {" & c & " {" & Detail(T4, 3) & "}; " & d & " {" & Detail(T5, 7) & "}}"}, Groups(2))
+            Assert.Equal({Datum(T1) & ", 0.01 kb {" & a & "\same.txt; " & b & "\same.txt}",
+                          Datum(T6) & ", 0.01 kb {" & b & "\x1.bin; " & c & "\y1.bin}"}, Groups(3))
+            Assert.Equal(r, Main().txt_pfad.Text)
+            Assert.True(Main().btn_drucken.Enabled)
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
+    ' A folder dialog that is cancelled gives back no path: nothing is scanned.
+    <Fact>
+    Public Sub CancelledFolderDialogScansNothing()
+        Try
+            Main().Show()
+            Using closer As New ModalCloser()
+                Main().Button1.PerformClick()
+                Assert.Equal(1, closer.Closed.Count)
+            End Using
+            Assert.Equal("", Main().txt_pfad.Text)
+            For category As Integer = 0 To 3
+                Assert.Empty(Groups(category))
+            Next
+            Assert.False(Main().btn_drucken.Enabled)
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SearchLeavesSubfoldersOutUnlessRecursiveAndClearsMatches()
+        Dim r As String = MakeFolder()
+        Dim fs As New Global.finddoublefile.FileSearcher("*.*")
+        fs.Search(Path.Combine(r, "c"), True)
+        Assert.Equal(5, fs.Matches.Count)
+        fs.Search(Path.Combine(r, "c"), False)
+        Assert.Equal({"n.txt", "unique.dat", "y1.bin"}, fs.Matches.Cast(Of FileInfo)().Select(Function(f) f.Name).OrderBy(Function(n) n).ToArray())
+    End Sub
+End Class

@@ -76,6 +76,7 @@ Public Class frm_drucken
                 pd.Print()
             Finally
                 streamToPrint.Close()
+                printFont.Dispose()
             End Try
         Catch ex As Exception
             MessageBox.Show(ex.Message)

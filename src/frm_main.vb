@@ -46,9 +46,12 @@ Public Class frm_main
 
         Dim objShell As Object
         objShell = CreateObject("Shell.Application")
-        path = objShell.BrowseForFolder( _
+        ' The shell gives back no folder when the dialog is cancelled; path then stays "".
+        Dim objFolder As Object
+        objFolder = objShell.BrowseForFolder( _
         0, "Wählen Sie einen Ordner aus!", _
-        0).Self.Path
+        0)
+        If objFolder IsNot Nothing Then path = objFolder.Self.Path
         txt_pfad.Text = path
 
         ' Nothing is scanned or cleared in the database unless a folder path came back.
@@ -172,11 +175,13 @@ Public Class frm_main
                     zaehler2 = 0
 
                     While r2.read
-                        If Not (finde(r2("datei"), 1)) Or zaehler > 0 Then
+                        ' A group node is found by its key, name and size, since one name
+                        ' can head several groups of different sizes.
+                        If Not txt_liste.Nodes(1).Nodes.ContainsKey(r2("datei") & "|" & r2("groesse")) Or zaehler > 0 Then
                             If zaehler = 0 Then
                                 ' Because the query filters on datei, r1 and r2 carry the same
                                 ' name here.
-                                txt_liste.Nodes(1).Nodes.Add(r1("datei"))
+                                txt_liste.Nodes(1).Nodes.Add(r1("datei") & "|" & r1("groesse"), r1("datei"))
                                 zaehler = zaehler + 1
                             End If
                             txt_liste.Nodes(1).Nodes(id2).Nodes.Add(r2("pfad"))
@@ -209,9 +214,10 @@ Public Class frm_main
                     zaehler2 = 0
 
                     While r2.read
-                        If Not (finde(r2("datei"), 0)) Or zaehler > 0 Then
+                        ' Found by its key, name, size and date, as in category 1.
+                        If Not txt_liste.Nodes(0).Nodes.ContainsKey(r2("datei") & "|" & r2("groesse") & "|" & r2("datum")) Or zaehler > 0 Then
                             If zaehler = 0 Then
-                                txt_liste.Nodes(0).Nodes.Add(r1("datei"))
+                                txt_liste.Nodes(0).Nodes.Add(r1("datei") & "|" & r1("groesse") & "|" & r1("datum"), r1("datei"))
                                 zaehler = zaehler + 1
                             End If
                             txt_liste.Nodes(0).Nodes(id3).Nodes.Add(r2("pfad"))

@@ -23,8 +23,9 @@ Friend Module Helpers
         Global.finddoublefile.My.MyProject.Forms.frm_main = Nothing
     End Sub
 
-    ' A folder in which a, b, c and c/d each start at most one group of a category, so that the
-    ' groups have a fixed order; unique.dat is a double in no category.
+    ' A folder in which a, b, c, c/d and e each start at most one group of a category, so that the
+    ' groups have a fixed order; e holds a second group of same.txt, of another size; unique.dat is
+    ' a double in no category.
     Public Function MakeFolder() As String
         Dim root As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Write(root, "a/same.txt", "hello", T1)
@@ -35,6 +36,8 @@ Friend Module Helpers
         Write(root, "c/d/n.txt", "abcdef", T5)
         Write(root, "b/x1.bin", "1234567", T6)
         Write(root, "c/y1.bin", "7654321", T6)
+        Write(root, "e/same.txt", "hello again", T2)
+        Write(root, "e/f/same.txt", "hello again", T2)
         Write(root, "c/unique.dat", "uniqueuniqueunique", New DateTime(2024, 6, 6, 6, 6, 6))
         Return root
     End Function

@@ -20,7 +20,8 @@ Public Class PrintTests
             Dim expected As String() = {"Find double file - Version 1.0", "--", "Gewähltes Verzeichnis: " & r,
                 "Ausdruck: Name und Größe gleich", "--", " ",
                 "same.txt", "   --> " & a, "          " & Detail(T1, 6), "   --> " & b, "          " & Detail(T1, 6), "",
-                "ns.txt", "   --> " & b, "          " & Detail(T2, 5), "   --> " & Path.Combine(r, "c", "d"), "          " & Detail(T3, 5), ""}
+                "ns.txt", "   --> " & b, "          " & Detail(T2, 5), "   --> " & Path.Combine(r, "c", "d"), "          " & Detail(T3, 5), "",
+                "same.txt", "   --> " & Path.Combine(r, "e"), "          " & Detail(T2, 12), "   --> " & Path.Combine(r, "e", "f"), "          " & Detail(T2, 12), ""}
             Assert.Equal(String.Join(vbCr, expected) & vbCr, File.ReadAllText("finddoublefile.txt"))
         Finally
             CloseForms()

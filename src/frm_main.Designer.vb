@@ -20,7 +20,7 @@ Partial Class frm_main
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.btn_schliessen = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btn_starten = New System.Windows.Forms.Button
         Me.btn_drucken = New System.Windows.Forms.Button
         Me.txt_liste = New System.Windows.Forms.TreeView
         Me.dbc_main = New System.Data.OleDb.OleDbConnection
@@ -41,14 +41,14 @@ Partial Class frm_main
         Me.btn_schliessen.Text = "Schliessen"
         Me.btn_schliessen.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btn_starten
         '
-        Me.Button1.Location = New System.Drawing.Point(477, 378)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(75, 23)
-        Me.Button1.TabIndex = 0
-        Me.Button1.Text = "Starten"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btn_starten.Location = New System.Drawing.Point(477, 378)
+        Me.btn_starten.Name = "btn_starten"
+        Me.btn_starten.Size = New System.Drawing.Size(75, 23)
+        Me.btn_starten.TabIndex = 0
+        Me.btn_starten.Text = "Starten"
+        Me.btn_starten.UseVisualStyleBackColor = True
         '
         'btn_drucken
         '
@@ -113,7 +113,7 @@ Partial Class frm_main
         Me.Controls.Add(Me.sts_main)
         Me.Controls.Add(Me.txt_liste)
         Me.Controls.Add(Me.btn_drucken)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btn_starten)
         Me.Controls.Add(Me.btn_schliessen)
         Me.Name = "frm_main"
         Me.Text = "Find double file - Version 1.0"
@@ -124,7 +124,7 @@ Partial Class frm_main
 
     End Sub
     Friend WithEvents btn_schliessen As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btn_starten As System.Windows.Forms.Button
     Friend WithEvents btn_drucken As System.Windows.Forms.Button
     Friend WithEvents txt_liste As System.Windows.Forms.TreeView
     Friend WithEvents dbc_main As System.Data.OleDb.OleDbConnection

@@ -16,7 +16,7 @@ Public Class frm_main
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btn_starten_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_starten.Click
         Dim fs As New FileSearcher("*.*")
         Dim datei As System.IO.FileInfo
         Dim id As Integer = 1

@@ -54,7 +54,7 @@ Friend Module Helpers
         Environment.SetEnvironmentVariable("SHELL_BROWSEFORFOLDER", folder)
         Try
             Main().Show()
-            Main().Button1.PerformClick()
+            Main().btn_starten.PerformClick()
         Finally
             Environment.SetEnvironmentVariable("SHELL_BROWSEFORFOLDER", Nothing)
         End Try

@@ -34,7 +34,7 @@ Public Class ScanTests
         Try
             Main().Show()
             Using closer As New ModalCloser()
-                Main().Button1.PerformClick()
+                Main().btn_starten.PerformClick()
                 Assert.Equal(1, closer.Closed.Count)
             End Using
             Assert.Equal("", Main().txt_pfad.Text)

@@ -29,10 +29,7 @@ Public Class frm_main
         Dim r2 As System.Object
         Dim counter As Integer = 1
         Dim max As Integer = 0
-        Dim rekord As Integer = 0
         Dim path As String = ""
-        Dim goon As String = ""
-        Dim d_tmp As String = ""
 
 
         sts_vorgang.Text = "Select path  "

@@ -1,6 +1,6 @@
 Public Class PrintTests
 
-    ' Job 3: after a scan, Drucken on frm_main opens frm_drucken; its Drucken writes the report
+    ' After a scan, Drucken on frm_main opens frm_drucken; its Drucken writes the report
     ' of the chosen criterion, prints it on the default printer and closes the dialog.
     <Fact>
     Public Sub DruckenWritesAndPrintsTheReportOfTheChosenCriterion()

@@ -1,6 +1,6 @@
 Public Class ScanTests
 
-    ' Job 2: Starten lists each group of doubles once under its categories and enables Drucken.
+    ' Starten lists each group of doubles once under its categories and enables Drucken.
     <Fact>
     Public Sub StartenListsTheDoublesOfEachCategory()
         Try

@@ -1,6 +1,6 @@
 Public Class StartTests
 
-    ' Job 1: the program's start makes frm_main's default instance its main form, which opens
+    ' The program's start makes frm_main's default instance its main form, which opens
     ' with the four categories, "Idle" and a disabled Drucken.
     <Fact>
     Public Sub StartOpensMainFormWithFourCategories()
@@ -21,7 +21,7 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' Job 4: Schliessen closes the main form, which ends the program.
+    ' Schliessen closes the main form, which ends the program.
     <Fact>
     Public Sub SchliessenClosesMainForm()
         Try
